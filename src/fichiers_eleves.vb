@@ -268,7 +268,7 @@ Public Class fichiers_eleves
                 Else ' Alerte Sconet
 
                     If test_nombre_fichier = 0 Then
-                        MsgBox("Le fichier ""ExportXML_Nomenclature.xml.zip"" ne contient pas de fichier xml." & Chr(13) & Chr(13) & "Ceci est peut être un défaut de Sconet." & Chr(13) & _
+                        MsgBox("Le fichier ""ExportXML_Nomenclature.zip"" ne contient pas de fichier xml." & Chr(13) & Chr(13) & "Ceci est peut être un défaut de Sconet." & Chr(13) & _
                         "1 : Décompressez le fichier ""ExportXML_Nomenclature.zip"". " & Chr(13) & _
                         "2 : Vous obtenez un fichier nommé ""ExportXML_Nomenclature"" sans extension." & Chr(13) & _
                         "3 : Ajoutez l'extension "".zip"" à ce fichier et décompressez le." & Chr(13) & _
