@@ -147,6 +147,7 @@ Public Class FichiersElevesTests
 
         Assert.True(File.Exists(Systeme("ElevesSansAdresses.xml")))
         Assert.True(File.Exists(Systeme("Nomenclature.xml")))
+        Assert.EndsWith("ExportXML_ElevesSansAdresses.zip", dialogue.TextBox1.Text)
         Assert.EndsWith("ExportXML_Nomenclature.zip", dialogue.TextBox2.Text)
         Cliquer(dialogue.Button3)
         Assert.True(principal.Button6.Visible)
