@@ -35,6 +35,7 @@ Public Class fichiers_eleves
         PictureBox1.Image = My.Resources.cancel_f2
         PictureBox2.Image = My.Resources.cancel_f2
         principal.fichier_ElevesSansAdresses = ""
+        principal.fichier_Nomenclature = ""
         TextBox1.Text = ""
         TextBox2.Text = ""
 
@@ -62,6 +63,7 @@ Public Class fichiers_eleves
         PictureBox1.Image = My.Resources.cancel_f2
         PictureBox2.Image = My.Resources.cancel_f2
         principal.fichier_ElevesSansAdresses = ""
+        principal.fichier_Nomenclature = ""
         TextBox1.Text = ""
         TextBox2.Text = ""
 

@@ -88,6 +88,20 @@ Public Class FichiersElevesTests
     End Sub
 
     <Fact>
+    Public Sub SwitchingFormat_ThenCancelledSubjectDialog_CopiesNothing()
+        dialogue.RadioButton1.Checked = True
+        Choisir(dialogue.Button2, Donnee("Nomenclature.xml"))
+        dialogue.RadioButton2.Checked = True
+        dialogue.RadioButton1.Checked = True
+
+        Cliquer(dialogue.Button2)
+
+        Assert.Contains("MessageBoxForm", fermees)
+        Assert.False(File.Exists(Systeme("Nomenclature.xml")))
+        Assert.Equal("", dialogue.TextBox2.Text)
+    End Sub
+
+    <Fact>
     Public Sub XmlSelection_CopiesIntoSystemeAndShowsPath()
         dialogue.RadioButton1.Checked = True
         Choisir(dialogue.Button1, Donnee("ElevesSansAdresses.xml"))
