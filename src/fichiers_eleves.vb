@@ -1,9 +1,5 @@
-Imports System.IO.Compression
 Imports Microsoft.VisualBasic
-Imports System.Data.OleDb
-Imports System.Drawing.Printing
 Imports Shell32
-Imports System.Reflection.Assembly
 Imports System.Xml
 
 ''' <summary>
@@ -12,8 +8,6 @@ Imports System.Xml
 ''' ComboBox2, liste_Nomenclature).
 ''' </summary>
 Public Class fichiers_eleves
-
-    Private Shared msg As String
 
     Private Sub fichiers_eleves_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
