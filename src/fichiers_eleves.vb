@@ -124,13 +124,13 @@ Public Class fichiers_eleves
                 principal.TextBox12.Text = ""
             Else
 
-                Dim dos_source As String = ""
+                Dim dos_destination As String = ""
                 Dim fic_source_1 As String = ""
                 Dim test_nombre_fichier As String = ""
                 ' The extraction target is the application folder, while the checks below look
                 ' under principal.chemin_logiciel. An extracted file is only found when both paths
                 ' point to the same folder.
-                dos_source = My.Application.Info.DirectoryPath & "\systeme"
+                dos_destination = My.Application.Info.DirectoryPath & "\systeme"
                 fic_source_1 = principal.fichier_ElevesSansAdresses
 
 
@@ -140,7 +140,7 @@ Public Class fichiers_eleves
                 test_nombre_fichier = shl.NameSpace(fic_source_1).Items.Count
                 ' Extracts every top-level entry of the archive into systeme, keeping the entry
                 ' names.
-                shl.NameSpace(dos_source).CopyHere(shl.NameSpace(fic_source_1).Items)
+                shl.NameSpace(dos_destination).CopyHere(shl.NameSpace(fic_source_1).Items)
                 shl = Nothing
 
 
@@ -181,12 +181,12 @@ Public Class fichiers_eleves
         Dim DocElem_Nomenclature As XmlNode = fic_xml_Nomenclature.DocumentElement
         ' "//DONNEES//MATIERES" matches the first MATIERES at any depth below any DONNEES. If
         ' there is none, the Count on the next line throws.
-        Dim customerNodes_MATIERES As XmlNode = DocElem_Nomenclature.SelectSingleNode("//DONNEES//MATIERES")
-        Dim count_MATIERES As Int32 = customerNodes_MATIERES.ChildNodes.Count
+        Dim noeud_MATIERES As XmlNode = DocElem_Nomenclature.SelectSingleNode("//DONNEES//MATIERES")
+        Dim count_MATIERES As Int32 = noeud_MATIERES.ChildNodes.Count
         Dim SingleNode_MATIERES As XmlNode
 
         For i As Integer = 0 To count_MATIERES - 1
-            SingleNode_MATIERES = customerNodes_MATIERES
+            SingleNode_MATIERES = noeud_MATIERES
 
             ' Every child must have a CODE_GESTION element and a CODE_MATIERE attribute; otherwise
             ' this line throws.
@@ -243,16 +243,16 @@ Public Class fichiers_eleves
 
                 ' Copy La Nomenclature
 
-                Dim dos_source As String = ""
+                Dim dos_destination As String = ""
                 Dim fic_source_2 As String = ""
                 Dim test_nombre_fichier As String = ""
-                dos_source = My.Application.Info.DirectoryPath & "\systeme"
+                dos_destination = My.Application.Info.DirectoryPath & "\systeme"
                 fic_source_2 = principal.fichier_Nomenclature
 
 
                 Dim shl As New Shell32.Shell
                 test_nombre_fichier = shl.NameSpace(fic_source_2).Items.Count
-                shl.NameSpace(dos_source).CopyHere(shl.NameSpace(fic_source_2).Items)
+                shl.NameSpace(dos_destination).CopyHere(shl.NameSpace(fic_source_2).Items)
                 shl = Nothing
 
 
@@ -300,17 +300,17 @@ Public Class fichiers_eleves
                 fic_xml_ElevesSansAdresse.Load(principal.chemin_logiciel & "\systeme\ElevesSansAdresses.xml")
 
                 Dim DocElem_ElevesSansAdresse As XmlNode = fic_xml_ElevesSansAdresse.DocumentElement
-                Dim customerNodes_PARAMETRES As XmlNode = DocElem_ElevesSansAdresse.SelectSingleNode("//PARAMETRES")
+                Dim noeud_PARAMETRES As XmlNode = DocElem_ElevesSansAdresse.SelectSingleNode("//PARAMETRES")
                 Dim UAJ As String
                 ' A path starting with "//" searches the whole document, not just under
                 ' PARAMETRES. The same holds for ANNEE_SCOLAIRE and HORODATAGE.
-                UAJ = customerNodes_PARAMETRES.SelectSingleNode("//UAJ").InnerText
+                UAJ = noeud_PARAMETRES.SelectSingleNode("//UAJ").InnerText
 
                 principal.ComboBox2.SelectedItem = UAJ
 
-                anneeScolaire = customerNodes_PARAMETRES.SelectSingleNode("//ANNEE_SCOLAIRE").InnerText
+                anneeScolaire = noeud_PARAMETRES.SelectSingleNode("//ANNEE_SCOLAIRE").InnerText
 
-                Dim horodatage_ElevesSansAdresse As String = customerNodes_PARAMETRES.SelectSingleNode("//HORODATAGE").InnerText
+                Dim horodatage_ElevesSansAdresse As String = noeud_PARAMETRES.SelectSingleNode("//HORODATAGE").InnerText
 
                 ' The text box needs CR+LF pairs to break lines.
                 principal.TextBox12.Text = "Les fichiers sélectionnés sont : " & Chr(13) & _
