@@ -84,7 +84,7 @@ Public Class fichiers_eleves
             openFileDialog1.Title = "Selectionner le fichier ElevesSansAdresses.xml"
 
             If openFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-                principal.fichier_ElevesSansAdresses = openFileDialog1.FileName.ToString
+                principal.fichier_ElevesSansAdresses = openFileDialog1.FileName
             End If
 
             ' If the file dialog is cancelled, the previous path (possibly empty) is checked here.
@@ -116,7 +116,7 @@ Public Class fichiers_eleves
             openFileDialog2.Title = "Selectionner le fichier ExportXML_ElevesSansAdresses.zip"
 
             If openFileDialog2.ShowDialog = Windows.Forms.DialogResult.OK Then
-                principal.fichier_ElevesSansAdresses = openFileDialog2.FileName.ToString
+                principal.fichier_ElevesSansAdresses = openFileDialog2.FileName
             End If
 
             If Microsoft.VisualBasic.Right(principal.fichier_ElevesSansAdresses, 32) <> "ExportXML_ElevesSansAdresses.zip" Then
@@ -125,22 +125,19 @@ Public Class fichiers_eleves
             Else
 
                 Dim dos_destination As String = ""
-                Dim fic_source_1 As String = ""
-                Dim test_nombre_fichier As String = ""
+                Dim test_nombre_fichier As Integer
                 ' The extraction target is the application folder, while the checks below look
                 ' under principal.chemin_logiciel. An extracted file is only found when both paths
                 ' point to the same folder.
                 dos_destination = My.Application.Info.DirectoryPath & "\systeme"
-                fic_source_1 = principal.fichier_ElevesSansAdresses
 
 
                 Dim shl As New Shell32.Shell
-                ' This counts the top-level entries in the archive, not only XML files. The count
-                ' is stored as text and converted back for the comparison with 0.
-                test_nombre_fichier = shl.NameSpace(fic_source_1).Items.Count
+                ' This counts the top-level entries in the archive, not only XML files.
+                test_nombre_fichier = shl.NameSpace(principal.fichier_ElevesSansAdresses).Items.Count
                 ' Extracts every top-level entry of the archive into systeme, keeping the entry
                 ' names.
-                shl.NameSpace(dos_destination).CopyHere(shl.NameSpace(fic_source_1).Items)
+                shl.NameSpace(dos_destination).CopyHere(shl.NameSpace(principal.fichier_ElevesSansAdresses).Items)
                 shl = Nothing
 
 
@@ -183,14 +180,11 @@ Public Class fichiers_eleves
         ' there is none, the Count on the next line throws.
         Dim noeud_MATIERES As XmlNode = DocElem_Nomenclature.SelectSingleNode("//DONNEES//MATIERES")
         Dim count_MATIERES As Int32 = noeud_MATIERES.ChildNodes.Count
-        Dim SingleNode_MATIERES As XmlNode
 
         For i As Integer = 0 To count_MATIERES - 1
-            SingleNode_MATIERES = noeud_MATIERES
-
             ' Every child must have a CODE_GESTION element and a CODE_MATIERE attribute; otherwise
             ' this line throws.
-            principal.liste_Nomenclature.Add(SingleNode_MATIERES.ChildNodes.Item(i).SelectSingleNode("CODE_GESTION").InnerText, SingleNode_MATIERES.ChildNodes.Item(i).Attributes("CODE_MATIERE").Value)
+            principal.liste_Nomenclature.Add(noeud_MATIERES.ChildNodes.Item(i).SelectSingleNode("CODE_GESTION").InnerText, noeud_MATIERES.ChildNodes.Item(i).Attributes("CODE_MATIERE").Value)
 
         Next
     End Sub
@@ -204,7 +198,7 @@ Public Class fichiers_eleves
             openFileDialog3.Title = "Selectionner le fichier Nomenclature.xml"
 
             If openFileDialog3.ShowDialog = Windows.Forms.DialogResult.OK Then
-                principal.fichier_Nomenclature = openFileDialog3.FileName.ToString
+                principal.fichier_Nomenclature = openFileDialog3.FileName
             End If
 
             If Microsoft.VisualBasic.Right(principal.fichier_Nomenclature, 16) <> "Nomenclature.xml" Then
@@ -231,7 +225,7 @@ Public Class fichiers_eleves
             openFileDialog4.Title = "Selectionner le fichier ExportXML_Nomenclature.zip"
 
             If openFileDialog4.ShowDialog = Windows.Forms.DialogResult.OK Then
-                principal.fichier_Nomenclature = openFileDialog4.FileName.ToString
+                principal.fichier_Nomenclature = openFileDialog4.FileName
             End If
 
             ' Only the last 26 characters are compared, so the check accepts any path ending in
@@ -244,15 +238,13 @@ Public Class fichiers_eleves
                 ' Copy La Nomenclature
 
                 Dim dos_destination As String = ""
-                Dim fic_source_2 As String = ""
-                Dim test_nombre_fichier As String = ""
+                Dim test_nombre_fichier As Integer
                 dos_destination = My.Application.Info.DirectoryPath & "\systeme"
-                fic_source_2 = principal.fichier_Nomenclature
 
 
                 Dim shl As New Shell32.Shell
-                test_nombre_fichier = shl.NameSpace(fic_source_2).Items.Count
-                shl.NameSpace(dos_destination).CopyHere(shl.NameSpace(fic_source_2).Items)
+                test_nombre_fichier = shl.NameSpace(principal.fichier_Nomenclature).Items.Count
+                shl.NameSpace(dos_destination).CopyHere(shl.NameSpace(principal.fichier_Nomenclature).Items)
                 shl = Nothing
 
 
