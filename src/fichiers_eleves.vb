@@ -149,11 +149,11 @@ Public Class fichiers_eleves
                 Else ' Alerte Sconet
 
                     If test_nombre_fichier = 0 Then
-                        MsgBox("Le fichier ""ExportXML_ElevesSansAdresses.zip"" ne contient pas de fichier xml." & Chr(13) & Chr(13) & "Ceci est peut être un défaut de Sconet." & Chr(13) & _
-                        "1 : Décompressez le fichier ""ExportXML_ElevesSansAdresses.zip"". " & Chr(13) & _
-                        "2 : Vous obtenez un fichier nommé ""ExportXML_ElevesSansAdresses"" sans extension." & Chr(13) & _
-                        "3 : Ajoutez l'extension "".zip"" à ce fichier et décompressez le." & Chr(13) & _
-                        "4 : Vous obtenez le fichier ""ElevesSansAdresses.xml""." & Chr(13) & _
+                        MsgBox("Le fichier ""ExportXML_ElevesSansAdresses.zip"" ne contient pas de fichier xml." & vbCr & vbCr & "Ceci est peut être un défaut de Sconet." & vbCr & _
+                        "1 : Décompressez le fichier ""ExportXML_ElevesSansAdresses.zip"". " & vbCr & _
+                        "2 : Vous obtenez un fichier nommé ""ExportXML_ElevesSansAdresses"" sans extension." & vbCr & _
+                        "3 : Ajoutez l'extension "".zip"" à ce fichier et décompressez le." & vbCr & _
+                        "4 : Vous obtenez le fichier ""ElevesSansAdresses.xml""." & vbCr & _
                         "5 : Utilisez ensuite les fichiers au format xml pour créer les fichiers élèves.")
                     End If
                 End If
@@ -256,11 +256,11 @@ Public Class fichiers_eleves
                 Else ' Alerte Sconet
 
                     If test_nombre_fichier = 0 Then
-                        MsgBox("Le fichier ""ExportXML_Nomenclature.zip"" ne contient pas de fichier xml." & Chr(13) & Chr(13) & "Ceci est peut être un défaut de Sconet." & Chr(13) & _
-                        "1 : Décompressez le fichier ""ExportXML_Nomenclature.zip"". " & Chr(13) & _
-                        "2 : Vous obtenez un fichier nommé ""ExportXML_Nomenclature"" sans extension." & Chr(13) & _
-                        "3 : Ajoutez l'extension "".zip"" à ce fichier et décompressez le." & Chr(13) & _
-                        "4 : Vous obtenez le fichier ""Nomenclature.xml""." & Chr(13) & _
+                        MsgBox("Le fichier ""ExportXML_Nomenclature.zip"" ne contient pas de fichier xml." & vbCr & vbCr & "Ceci est peut être un défaut de Sconet." & vbCr & _
+                        "1 : Décompressez le fichier ""ExportXML_Nomenclature.zip"". " & vbCr & _
+                        "2 : Vous obtenez un fichier nommé ""ExportXML_Nomenclature"" sans extension." & vbCr & _
+                        "3 : Ajoutez l'extension "".zip"" à ce fichier et décompressez le." & vbCr & _
+                        "4 : Vous obtenez le fichier ""Nomenclature.xml""." & vbCr & _
                         "5 : Utilisez ensuite les fichiers au format xml pour créer les fichiers élèves.")
                     End If
                 End If
@@ -305,12 +305,12 @@ Public Class fichiers_eleves
                 Dim horodatage_ElevesSansAdresse As String = noeud_PARAMETRES.SelectSingleNode("//HORODATAGE").InnerText
 
                 ' The text box needs CR+LF pairs to break lines.
-                principal.TextBox12.Text = "Les fichiers sélectionnés sont : " & Chr(13) & _
-                 Chr(10) & principal.fichier_ElevesSansAdresses & Chr(13) & _
-                 Chr(10) & principal.fichier_Nomenclature & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Attention les fichiers élèves(.txt) préalablements créés seront effacés." & Chr(13) & Chr(10) & _
+                principal.TextBox12.Text = "Les fichiers sélectionnés sont : " & vbCrLf & _
+                 principal.fichier_ElevesSansAdresses & vbCrLf & _
+                 principal.fichier_Nomenclature & vbCrLf & vbCrLf & "Attention les fichiers élèves(.txt) préalablements créés seront effacés." & vbCrLf & _
                    "Vous pouvez traiter les fichiers de l'établissement."
 
-                principal.TextBox12.Text = principal.TextBox12.Text & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Les fichiers ont été extrait de SCONET le " & horodatage_ElevesSansAdresse
+                principal.TextBox12.Text = principal.TextBox12.Text & vbCrLf & vbCrLf & "Les fichiers ont été extrait de SCONET le " & horodatage_ElevesSansAdresse
             End If
         End If
 
@@ -327,19 +327,19 @@ Public Class fichiers_eleves
             principal.TextBox12.Text = ""
 
             If My.Computer.FileSystem.FileExists(principal.chemin_logiciel & "\systeme\Nomenclature.xml") = False Then
-                principal.TextBox12.Text = principal.TextBox12.Text & "Le fichier Nomenclature.xml n'existe pas, sélectionnez le fichier Nomenclature.xml ou ExportXML_Nomenclature.zip ." & Chr(13) & Chr(10)
+                principal.TextBox12.Text = principal.TextBox12.Text & "Le fichier Nomenclature.xml n'existe pas, sélectionnez le fichier Nomenclature.xml ou ExportXML_Nomenclature.zip ." & vbCrLf
             End If
 
 
             If My.Computer.FileSystem.FileExists(principal.chemin_logiciel & "\systeme\ElevesSansAdresses.xml") = False Then
-                principal.TextBox12.Text = principal.TextBox12.Text & "Le fichier ElevesSansAdresses.xml n'existe pas, sélectionnez le fichier ElevesSansAdresses.xml ou ExportXML_ElevesSansAdresses.zip ." & Chr(13) & Chr(10)
+                principal.TextBox12.Text = principal.TextBox12.Text & "Le fichier ElevesSansAdresses.xml n'existe pas, sélectionnez le fichier ElevesSansAdresses.xml ou ExportXML_ElevesSansAdresses.zip ." & vbCrLf
             End If
 
-            principal.TextBox12.Text = principal.TextBox12.Text & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Vous ne pouvez pas traiter les fichiers élèves. "
+            principal.TextBox12.Text = principal.TextBox12.Text & vbCrLf & vbCrLf & "Vous ne pouvez pas traiter les fichiers élèves. "
 
 
             Dim reponse As MsgBoxResult
-            reponse = MsgBox(principal.TextBox12.Text & Chr(13) & Chr(13) & "Voulez vous quand même fermer la fenêtre ?", MsgBoxStyle.OkCancel)
+            reponse = MsgBox(principal.TextBox12.Text & vbCr & vbCr & "Voulez vous quand même fermer la fenêtre ?", MsgBoxStyle.OkCancel)
 
             ' Cancel leaves the dialog open so the missing file can still be selected.
             If reponse = MsgBoxResult.Ok Then

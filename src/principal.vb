@@ -11,7 +11,7 @@ Public Class principal
     Private Sub principal_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         My.Computer.FileSystem.CreateDirectory(chemin_logiciel & "\systeme")
-        ComboBox2.Items.AddRange(My.Resources.etab.Split(New Char() {Chr(13), Chr(10)}, StringSplitOptions.RemoveEmptyEntries))
+        ComboBox2.Items.AddRange(My.Resources.etab.Split(New Char() {ControlChars.Cr, ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries))
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
